@@ -1,7 +1,7 @@
 // cprb run as a user runs it: `mono cprb.exe …` from the test's output folder, where the build
 // puts cprb.exe and PrbScripts.vbs. cprb writes its temp files beside itself, so these tests run
 // one at a time (one class, one collection). The robot is the HidLibrary stand-in: a folder of
-// device files named by HID_DEVICES.
+// device files named by HID_DEVICES. Compiling needs stubs/ (cscript) on PATH.
 using System;
 using System.Diagnostics;
 using System.IO;
@@ -45,6 +45,12 @@ namespace CprbTests
             }
         }
 
+        static string Script(string text) {
+            string path = Path.Combine(NewFolder(), "robot.prbs");
+            File.WriteAllText(path, text);
+            return path;
+        }
+
         static string[] Code(params string[] words) => Enumerable.Range(0, 127).Select(i => i < words.Length ? words[i] : "FFFFFFFF").ToArray();
 
         [Fact]
@@ -81,6 +87,35 @@ namespace CprbTests
             File.WriteAllLines(Path.Combine(Bin, "good.prblang"), Code());
             Assert.Equal(1, Cprb(Devices(), "good.prblang", "/t", "/s"));
             Assert.Equal(8, Cprb(Devices(Device, "2431_0311_b"), "good.prblang", "/t", "/s"));
+        }
+
+        [Fact]
+        public void CompileWritesBothPartsPadded() {
+            string script = Script("' two parts\r\nMotor 100, -100\r\nWait 1000\r\nRepeat\r\nMotor -1, 1\r\nWait 300\r\n");
+
+            Assert.Equal(0, Cprb(Devices(), script, "/b"));
+
+            string[] expected = Code("01649C00", "0203E800");
+            expected[63] = "01FF0100";
+            expected[64] = "02012C00";
+            Assert.Equal(expected, File.ReadAllLines(Path.Combine(Bin, "robot.prblang")));
+        }
+
+        [Fact]
+        public void CompileAndTransferSendsTheCodeAndDeletesTheTemporaryFile() {
+            string devices = Devices(Device);
+
+            Assert.Equal(0, Cprb(devices, Script("Motor 10, 20\nWait 2\n"), "/s"));
+
+            Assert.StartsWith("000100002000000000010A1400" + "02000200" + "FFFFFFFF", File.ReadAllLines(Path.Combine(devices, Device))[0]);
+            Assert.False(File.Exists(Path.Combine(Bin, "temp.prblang")));
+        }
+
+        [Fact]
+        public void CompileErrors() {
+            Assert.Equal(2, Cprb(Devices(), Script("Motor 1,\n"), "/b"));
+            Assert.Equal(2, Cprb(Devices(), Script(string.Concat(Enumerable.Repeat("Wait 1\n", 64))), "/b"));
+            Assert.Equal(4, Cprb(Devices(), Path.Combine(NewFolder(), "none.prbs"), "/b"));
         }
     }
 }
