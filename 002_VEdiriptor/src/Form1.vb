@@ -289,6 +289,7 @@ DOAGAIN:
             If Result = MsgBoxResult.Yes Then
                 If nomal_save(TCmain.SelectedTab) = True Then
                     TABc(TCmain.SelectedTab.Name) = False
+                    TABp(TCmain.SelectedTab.Name) = Nothing
                     TCmain.TabPages.Remove(TCmain.SelectedTab)
                 Else
                     ' When the save does not happen, such as a cancelled save dialog, the question
@@ -297,12 +298,13 @@ DOAGAIN:
                 End If
             ElseIf Result = MsgBoxResult.No Then
                 TABc(TCmain.SelectedTab.Name) = False
+                TABp(TCmain.SelectedTab.Name) = Nothing
                 TCmain.TabPages.Remove(TCmain.SelectedTab)
             ElseIf Result = MsgBoxResult.Cancel Then
                 Return
             End If
         Else
-            ' An unedited tab also clears its path, so the slot starts empty when it is reused.
+            ' Every closed tab clears its path, so the slot starts empty when it is reused.
             TABc(TCmain.SelectedTab.Name) = False
             TABp(TCmain.SelectedTab.Name) = Nothing
             TCmain.TabPages.Remove(TCmain.SelectedTab)
