@@ -7,10 +7,14 @@ Public Class EditorTests
     Private Class DropForm
         Inherits VEdiriptor.Form1
 
-        Public Sub Drop(ParamArray paths As String())
-            Dim data As New DataObject(DataFormats.FileDrop, paths)
-            Dim e As New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+        Public Function Enter(ParamArray paths As String()) As DragEventArgs
+            Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
             OnDragEnter(e)
+            Return e
+        End Function
+
+        Public Sub Drop(ParamArray paths As String())
+            Dim e As DragEventArgs = Enter(paths)
             Assert.Equal(DragDropEffects.Copy, e.Effect)
             OnDragDrop(e)
         End Sub
@@ -80,6 +84,16 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub AFolderIsNotTakenAndAnEditedBlankTabStays()
+        Using form As DropForm = Shown(New DropForm())
+            Assert.Equal(DragDropEffects.None, form.Enter(NewFile("Wait 5"), Path.GetTempPath()).Effect)
+            Editor(form).SelectedText = "Wait 1"
+            form.Drop(NewFile("Wait 5"))
+            Assert.Equal({"新しいファイル.prbs", "robot.prbs"}, form.TCmain.TabPages.Cast(Of TabPage)().Select(Function(t) t.Text))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SaveWritesTheEditedTabBackToItsFile()
         Using form As DropForm = Shown(New DropForm())
             Dim file As String = NewFile("' 前進" & vbCrLf & "Motor 1, 1" & vbCrLf)
@@ -144,11 +158,15 @@ Public Class EditorTests
             search.find_next.PerformClick()
             Assert.Equal(3, Editor(form).SelectionStart)
             Assert.Equal(2, Editor(form).SelectionLength)
+            search.find_prev.PerformClick()
+            Assert.Equal(0, Editor(form).SelectionStart)
 
             Editor(form).Select(0, 0)
             form.q_change_menu.PerformClick()
             search.replace_search_text.Text = "ab"
             search.replace_text.Text = "X"
+            search.replace_next.PerformClick()
+            Assert.Equal("X ab ab", Editor(form).Text)
             Dim messages As Integer = 0
             Using closer As New Timer With {.Interval = 100}
                 AddHandler closer.Tick,
