@@ -79,9 +79,8 @@ Namespace ManagedFooty2
 
         Private edited As Boolean
         Private quiet As Boolean
-        ' A new text is saved as Shift-JIS with CRLF, as cprb reads scripts.
-        Private fileEncoding As Encoding = Encoding.GetEncoding(932)
-        Private lineEnd As String = vbCrLf
+        Private fileEncoding As Encoding
+        Private lineEnd As String
         Private added As New List(Of Emphasis)
         ' Strings and comments, one group each, found in one left-to-right pass.
         Private ranges As Regex
@@ -113,6 +112,7 @@ Namespace ManagedFooty2
             Quietly(Sub() Font = New Font(Font.FontFamily, size))
         End Sub
 
+        ''' <summary>A new text is saved as Shift-JIS with CRLF, as cprb reads scripts.</summary>
         Public Sub CreateNew()
             SetText("", Encoding.GetEncoding(932), vbCrLf)
         End Sub
@@ -232,7 +232,7 @@ Namespace ManagedFooty2
                     rangeColors.Add(e.Color)
                 End If
             Next
-            ranges = New Regex(If(groups.Count = 0, "(?!)", String.Join("|", groups)), RegexOptions.Multiline)
+            ranges = New Regex(String.Join("|", groups), RegexOptions.Multiline)
             ShowEmphasis()
         End Sub
 
