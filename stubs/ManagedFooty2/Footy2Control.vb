@@ -106,10 +106,12 @@ Namespace ManagedFooty2
 
         Public Sub SetFontFace(ByVal mode As FontMode, ByVal name As String)
             Quietly(Sub() Font = New Font(name, Font.Size))
+            ShowEmphasis()
         End Sub
 
         Public Sub SetFontSize(ByVal size As Single)
             Quietly(Sub() Font = New Font(Font.FontFamily, size))
+            ShowEmphasis()
         End Sub
 
         ''' <summary>A new text is saved as Shift-JIS with CRLF, as cprb reads scripts.</summary>
