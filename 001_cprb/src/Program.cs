@@ -55,7 +55,7 @@ namespace cprb
 
         static void trans(string filename) {
             //バイトコード読み込み
-            List<byte> byteCodes = LogReader(appPath + filename);
+            List<byte> byteCodes = LogReader(Path.Combine(appPath, filename));
             delLangTemp(true);
             //バイトコード変換
             List<byte> data = new List<byte>();
@@ -140,7 +140,7 @@ namespace cprb
             int MaxTrycount = 5;
 
             byte[] outdata = new byte[65];
-            for (int i = 0; i < 14; i++) {
+            for (int i = 0; i < 16; i++) {
                 byte[] senddata = data.GetRange(count, 65).ToArray();
 
                 bool[] results = new bool[MaxTrycount];
@@ -318,6 +318,11 @@ namespace cprb
                     delLangTemp(true);
                     EndJobs(8);
                 }
+            }
+            if (data.Count < 127 * 4) {
+                Console.WriteLine("\nプロロボ用バイナリコードが不正です。");
+                delLangTemp(true);
+                EndJobs(8);
             }
             try {
                 sr.Close();

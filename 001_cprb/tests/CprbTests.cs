@@ -67,22 +67,26 @@ namespace CprbTests
         [Fact]
         public void TransferSendsEachReportTwiceThenTheClosingReport() {
             string[] code = Enumerable.Range(0, 127).Select(i => ((uint)i * 0x01010101u).ToString("X8")).ToArray();
-            File.WriteAllLines(Path.Combine(Bin, "hand.prblang"), code);
+            string file = Path.Combine(NewFolder(), "hand.prblang");
+            File.WriteAllLines(file, code);
             string devices = Devices(Device);
 
-            Assert.Equal(0, Cprb(devices, "hand.prblang", "/t"));
+            Assert.Equal(0, Cprb(devices, file, "/t"));
 
             string[] reports = File.ReadAllLines(Path.Combine(devices, Device));
-            Assert.Equal(30, reports.Length);
+            Assert.Equal(34, reports.Length);
             Assert.StartsWith("000100002000000000" + string.Concat(code.Take(7)), reports[0]);
-            for (int i = 0; i < 30; i += 2) Assert.Equal(reports[i], reports[i + 1]);
-            Assert.StartsWith("0008000000", reports[29]);
+            Assert.StartsWith("0001E00120" + string.Concat(code.Skip(119)), reports[31]);
+            for (int i = 0; i < 34; i += 2) Assert.Equal(reports[i], reports[i + 1]);
+            Assert.StartsWith("0008000000", reports[33]);
         }
 
         [Fact]
         public void TransferErrors() {
             File.WriteAllLines(Path.Combine(Bin, "bad.prblang"), Enumerable.Repeat("0102XY04", 127));
             Assert.Equal(8, Cprb(Devices(Device), "bad.prblang", "/t", "/s"));
+            File.WriteAllLines(Path.Combine(Bin, "short.prblang"), Code().Take(126));
+            Assert.Equal(8, Cprb(Devices(Device), "short.prblang", "/t", "/s"));
             Assert.Equal(4, Cprb(Devices(Device), "missing.prblang", "/t", "/s"));
             File.WriteAllLines(Path.Combine(Bin, "good.prblang"), Code());
             Assert.Equal(1, Cprb(Devices(), "good.prblang", "/t", "/s"));
