@@ -60,13 +60,15 @@ Public Class Form1
         ' From here any failing statement is passed over and the next one runs. A file that cannot
         ' be read, or a -1 from new_tab, does not stop the loop.
         On Error Resume Next
-        For y = 0 To filepath.Length
+        For y = 0 To filepath.Length - 1
             str = new_tab(IO.Path.GetFileName(filepath(y)))
+            Err.Clear()
             footy2s(str).ReadFile(filepath(y), Footy2Control.CharSetMode.Automatic)
             coloring(footy2s(str))
             TCmain.SelectedTab = TABs(str)
             ' Once a path is recorded, later saves of this tab write back to it without a dialog.
-            TABp(str) = filepath(y)
+            ' A file that could not be read records none, so no save writes over it.
+            If Err.Number = 0 Then TABp(str) = filepath(y)
         Next y
 
     End Sub
@@ -125,6 +127,7 @@ Public Class Form1
                 objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 3, p, Footy2Control.IndependentFlags.KeywordAfterCheck, Color.Purple)
             End If
         Loop
+        SR.Close()
         'functions.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Functions.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
 
@@ -135,6 +138,7 @@ Public Class Form1
                 objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 4, p, Footy2Control.IndependentFlags.FunctionOperatorCheck, Color.SlateBlue)
             End If
         Loop
+        SR.Close()
         'statements.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Statements.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
@@ -147,6 +151,7 @@ Public Class Form1
 
             End If
         Loop
+        SR.Close()
         'constants.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Constants.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
@@ -159,6 +164,7 @@ Public Class Form1
 
             End If
         Loop
+        SR.Close()
         'events.Iniの読み込み
         p(5) = False
         SR = New IO.StreamReader(Application.StartupPath & "\words\Events.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
@@ -172,6 +178,7 @@ Public Class Form1
 
             End If
         Loop
+        SR.Close()
         'objects.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Objects.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
@@ -184,6 +191,7 @@ Public Class Form1
 
             End If
         Loop
+        SR.Close()
         'Propertys.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Properties.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
@@ -196,6 +204,7 @@ Public Class Form1
 
             End If
         Loop
+        SR.Close()
         objc.FlushEmphasis()
     End Sub
 
@@ -496,6 +505,9 @@ DOAGAIN:
             End If
             Dim tabnum As Integer
             tabnum = new_tab(IO.Path.GetFileName(open_dialog.FileName))
+            If tabnum = -1 Then
+                Return
+            End If
             footy2s(tabnum).ReadFile(open_dialog.FileName, Footy2Control.CharSetMode.Automatic)
             ' Highlighting is rebuilt after the text is loaded, the same as for a drop.
             coloring(footy2s(tabnum))
@@ -612,13 +624,12 @@ DOAGAIN:
         Allsave()
     End Sub
     ''' <summary>
-    ''' Every slot from 0 to the highest one in use goes through nomal_save; a slot without a path
-    ''' opens the save dialog.
+    ''' Every slot in use goes through nomal_save; a slot without a path opens the save dialog.
     ''' </summary>
     Private Sub Allsave()
         Dim r As Integer
         For r = 0 To Array.LastIndexOf(TABc, True)
-            nomal_save(TABs(r))
+            If TABc(r) Then nomal_save(TABs(r))
         Next r
     End Sub
 
@@ -771,8 +782,8 @@ DOAGAIN:
     End Sub
 
     ''' <summary>
-    ''' Uses the same close-all loop as FormClosing, stores the window settings here, and then ends
-    ''' the process with Environment.Exit.
+    ''' Uses the same close-all loop as FormClosing, stores and saves the window settings here, and
+    ''' then ends the process with Environment.Exit.
     ''' </summary>
     Private Sub exit_munu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles exit_munu.Click
 
@@ -792,6 +803,7 @@ DOAGAIN:
         Else
             My.Settings.BIG = True
         End If
+        My.Settings.Save()
         Environment.Exit(0)
     End Sub
 End Class

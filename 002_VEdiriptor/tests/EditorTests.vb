@@ -36,6 +36,24 @@ Public Class EditorTests
         Loop Until Date.Now > stopAt
     End Sub
 
+    ''' <summary>Runs the action, pressing the button captioned answer in each modal window that it
+    ''' opens (a message box or a file dialog), and returns how many windows there were.</summary>
+    Private Shared Function Answering(ByVal answer As String, ByVal action As Action) As Integer
+        Dim windows As Integer = 0
+        Using closer As New Timer With {.Interval = 100}
+            AddHandler closer.Tick,
+                Sub()
+                    For Each open As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                        windows += 1
+                        open.Controls.OfType(Of Button)().First(Function(b) b.Text = answer).PerformClick()
+                    Next
+                End Sub
+            closer.Start()
+            action()
+        End Using
+        Return windows
+    End Function
+
     Private Shared Function Editor(ByVal form As VEdiriptor.Form1) As Footy2Control
         Return CType(form.TCmain.SelectedTab.Controls(0), Footy2Control)
     End Function
@@ -101,6 +119,40 @@ Public Class EditorTests
             Editor(form).SelectedText = "Wait 9" & vbLf
             form.save_menu.PerformClick()
             Assert.Equal(ShiftJis.GetBytes("Wait 9" & vbCrLf & "' 前進" & vbCrLf & "Motor 1, 1" & vbCrLf), IO.File.ReadAllBytes(file))
+
+            ' Save all passes over the closed slot between the two files, so no dialog opens.
+            form.newfile_menu.PerformClick()
+            Dim second As String = NewFile("Wait 1")
+            form.Drop(second)
+            form.TCmain.SelectedIndex = 1
+            form.closetabA_menu.PerformClick()
+            CType(form.TCmain.TabPages(1).Controls(0), Footy2Control).SelectedText = "Wait 2 "
+            Assert.Equal(0, Answering("Cancel", Sub() form.Allsave_munu.PerformClick()))
+            Assert.Equal("Wait 2 Wait 1", IO.File.ReadAllText(second, ShiftJis))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsksForAPathWhereTheTabHoldsNoFile()
+        Using form As DropForm = Shown(New DropForm())
+            ' A new tab in the slot of an edited file closed with No
+            Dim closed As String = NewFile("Motor 1, 1")
+            form.newfile_menu.PerformClick()
+            form.Drop(closed)
+            Editor(form).SelectedText = "Wait 1"
+            Assert.Equal(1, Answering("No", Sub() form.closetabA_menu.PerformClick()))
+            form.newfile_menu.PerformClick()
+            Editor(form).SelectedText = "Wait 2"
+            Assert.Equal(1, Answering("Cancel", Sub() form.save_menu.PerformClick()))
+            ' A dropped file that could not be read
+            Dim locked As String = NewFile("Motor 2, 2")
+            Using New FileStream(locked, FileMode.Open, FileAccess.Read, FileShare.None)
+                form.Drop(locked)
+            End Using
+            Editor(form).SelectedText = "Wait 3"
+            Assert.Equal(1, Answering("Cancel", Sub() form.save_menu.PerformClick()))
+            Assert.Equal("Motor 1, 1", IO.File.ReadAllText(closed, ShiftJis))
+            Assert.Equal("Motor 2, 2", IO.File.ReadAllText(locked, ShiftJis))
         End Using
     End Sub
 
@@ -167,22 +219,8 @@ Public Class EditorTests
             search.replace_text.Text = "X"
             search.replace_next.PerformClick()
             Assert.Equal("X ab ab", Editor(form).Text)
-            Dim messages As Integer = 0
-            Using closer As New Timer With {.Interval = 100}
-                AddHandler closer.Tick,
-                    Sub()
-                        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                            If open IsNot form AndAlso open IsNot search AndAlso open.Text = form.TITLE Then
-                                messages += 1
-                                open.Close()
-                            End If
-                        Next
-                    End Sub
-                closer.Start()
-                search.replace_all.PerformClick()
-            End Using
+            Assert.Equal(1, Answering("OK", Sub() search.replace_all.PerformClick()))
             Assert.Equal("X X X", Editor(form).Text)
-            Assert.Equal(1, messages)
             search.Close()
         End Using
     End Sub
