@@ -15,7 +15,7 @@ namespace cprb
         private static string appPath = Directory.GetParent(Assembly.GetExecutingAssembly().Location).FullName + @"\";
         private static List<HidDevice> HidDeviceList;
         private static HidDevice prbDevice;
-        private static bool isParse = false;
+        private static bool isPause = false;
         private static bool isBinout = false;
         private static bool isTrans = false;
         private static bool isSilent = false;
@@ -30,7 +30,7 @@ namespace cprb
             }
 
             //引数の解析
-            if (args.ToList().Where(a => a.ToLower() == "/p").ToList().Count > 0) isParse = true;
+            if (args.ToList().Where(a => a.ToLower() == "/p").ToList().Count > 0) isPause = true;
             if (args.ToList().Where(a => a.ToLower() == "/b").ToList().Count > 0) isBinout = true;
             if (args.ToList().Where(a => a.ToLower() == "/t").ToList().Count > 0) isTrans = true;
             if (args.ToList().Where(a => a.ToLower() == "/s").ToList().Count > 0) isSilent = true;
@@ -136,7 +136,7 @@ namespace cprb
             Console.WriteLine("\n転送中です...");
             int count = 0;
 
-            int trycount = 1;
+            int timeout = 1;
             int MaxTrycount = 5;
 
             byte[] outdata = new byte[65];
@@ -144,11 +144,11 @@ namespace cprb
                 byte[] senddata = data.GetRange(count, 65).ToArray();
 
                 bool[] results = new bool[MaxTrycount];
-                bool isFalseFinished = false;
+                bool isFirstFinished = false;
                 for (int j = 0; j < MaxTrycount; j++) {
-                    results[j] = prbDevice.Write(senddata, trycount);
-                    if (results[j] && isFalseFinished) break;
-                    if (results[j]) isFalseFinished = true;
+                    results[j] = prbDevice.Write(senddata, timeout);
+                    if (results[j] && isFirstFinished) break;
+                    if (results[j]) isFirstFinished = true;
                 }
                 if (!results.Any(n => n)) {
                     Console.WriteLine("\nプロロボへの転送に失敗しました。");
@@ -165,7 +165,7 @@ namespace cprb
 
             //最終転送
             //[0x00][0x08][0x00][0x00][0x00] 走り終わった
-            bool isFalseFil = false;
+            bool isFirstFinished_ = false;
             outdata[0] = 0x00;
             outdata[1] = 0x08;
             outdata[2] = 0x00;
@@ -173,9 +173,9 @@ namespace cprb
             outdata[4] = 0x00;
             bool[] results_ = new bool[MaxTrycount];
             for (int i = 0; i < MaxTrycount; i++) {
-                results_[i] = prbDevice.Write(outdata, trycount);
-                if (results_[i] && isFalseFil) break;
-                if (results_[i]) isFalseFil = true;
+                results_[i] = prbDevice.Write(outdata, timeout);
+                if (results_[i] && isFirstFinished_) break;
+                if (results_[i]) isFirstFinished_ = true;
             }
             if (!results_.Any(n => n)) {
                 Console.WriteLine("\nプロロボへの転送に失敗しました。");
@@ -245,7 +245,7 @@ namespace cprb
             }
 
             //一応終わりを255で埋める
-            data.AddRange(Enumerable.Repeat((byte)0xff, 1024 - data.Count).ToList());
+            data.AddRange(Enumerable.Repeat((byte)0xff, 1024 - data.Count));
         }
 
         static void connectPrb() {
@@ -342,7 +342,7 @@ namespace cprb
 
             }
             
-            if (isParse) {
+            if (isPause) {
                 Console.Write("\n終了するには何かキーを押してください...");
                 Console.ReadKey();
             }
