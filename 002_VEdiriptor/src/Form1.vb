@@ -56,19 +56,19 @@ Public Class Form1
             Close_TabA()
         End If
         Dim y As Integer = 0
-        Dim str As Integer
+        Dim tabnum As Integer
         ' From here any failing statement is passed over and the next one runs. A file that cannot
         ' be read, or a -1 from new_tab, does not stop the loop.
         On Error Resume Next
         For y = 0 To filepath.Length - 1
-            str = new_tab(IO.Path.GetFileName(filepath(y)))
+            tabnum = new_tab(IO.Path.GetFileName(filepath(y)))
             Err.Clear()
-            footy2s(str).ReadFile(filepath(y), Footy2Control.CharSetMode.Automatic)
-            coloring(footy2s(str))
-            TCmain.SelectedTab = TABs(str)
+            footy2s(tabnum).ReadFile(filepath(y), Footy2Control.CharSetMode.Automatic)
+            coloring(footy2s(tabnum))
+            TCmain.SelectedTab = TABs(tabnum)
             ' Once a path is recorded, later saves of this tab write back to it without a dialog.
             ' A file that could not be read records none, so no save writes over it.
-            If Err.Number = 0 Then TABp(str) = filepath(y)
+            If Err.Number = 0 Then TABp(tabnum) = filepath(y)
         Next y
 
     End Sub
@@ -105,26 +105,26 @@ Public Class Form1
     ''' narrowed, so each level switched off stays off for every later group; reordering the groups
     ''' changes their permissions. A missing word file throws out of this method.
     ''' </summary>
-    Private Sub coloring(ByVal objc As Footy2Control)
+    Private Sub coloring(ByVal editor As Footy2Control)
         Dim p As New PermitLevel()
         p.AllowAll()
-        objc.ClearEmphasis()
+        editor.ClearEmphasis()
         '文字列
         p(2) = False
-        objc.AddEmphasis("""", """", Footy2Control.EmpMode.Force, Footy2Control.EmpType.Uniformed, 1, p, Footy2Control.IndependentFlags.AlwaysCheck, Color.Sienna)
+        editor.AddEmphasis("""", """", Footy2Control.EmpMode.Force, Footy2Control.EmpType.Uniformed, 1, p, Footy2Control.IndependentFlags.AlwaysCheck, Color.Sienna)
         p(1) = False
         'コメント
-        objc.AddEmphasis("'", "", Footy2Control.EmpMode.MeMo, Footy2Control.EmpType.Uniformed, 2, p, Footy2Control.IndependentFlags.AlwaysCheck, Color.ForestGreen)
+        editor.AddEmphasis("'", "", Footy2Control.EmpMode.MeMo, Footy2Control.EmpType.Uniformed, 2, p, Footy2Control.IndependentFlags.AlwaysCheck, Color.ForestGreen)
         'operators.Iniの読み込み
         Dim SR As New IO.StreamReader(Application.StartupPath & "\words\Operators.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         p(3) = False
         p(4) = False
-        Dim sr1 As String
+        Dim word As String
         Do Until SR.EndOfStream
-            sr1 = SR.ReadLine()
-            If Strings.Left(sr1, 1) <> "'" And Len(sr1) <> 0 Then
+            word = SR.ReadLine()
+            If Strings.Left(word, 1) <> "'" And Len(word) <> 0 Then
                 'キーワードを色つける。
-                objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 3, p, Footy2Control.IndependentFlags.KeywordAfterCheck, Color.Purple)
+                editor.AddEmphasis(word, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 3, p, Footy2Control.IndependentFlags.KeywordAfterCheck, Color.Purple)
             End If
         Loop
         SR.Close()
@@ -132,21 +132,21 @@ Public Class Form1
         SR = New IO.StreamReader(Application.StartupPath & "\words\Functions.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
 
         Do Until SR.EndOfStream
-            sr1 = SR.ReadLine()
-            If Strings.Left(sr1, 1) <> "'" And Len(sr1) <> 0 Then
+            word = SR.ReadLine()
+            If Strings.Left(word, 1) <> "'" And Len(word) <> 0 Then
                 'キーワードを色つける。
-                objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 4, p, Footy2Control.IndependentFlags.FunctionOperatorCheck, Color.SlateBlue)
+                editor.AddEmphasis(word, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 4, p, Footy2Control.IndependentFlags.FunctionOperatorCheck, Color.SlateBlue)
             End If
         Loop
         SR.Close()
         'statements.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Statements.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
-            sr1 = SR.ReadLine()
-            If Strings.Left(sr1, 1) <> "'" And Len(sr1) <> 0 Then
+            word = SR.ReadLine()
+            If Strings.Left(word, 1) <> "'" And Len(word) <> 0 Then
 
 
-                objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 4, p, Footy2Control.IndependentFlags.KeywordAfterCheck, Color.Blue)
+                editor.AddEmphasis(word, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 4, p, Footy2Control.IndependentFlags.KeywordAfterCheck, Color.Blue)
 
 
             End If
@@ -155,11 +155,11 @@ Public Class Form1
         'constants.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Constants.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
-            sr1 = SR.ReadLine()
-            If Strings.Left(sr1, 1) <> "'" And Len(sr1) <> 0 Then
+            word = SR.ReadLine()
+            If Strings.Left(word, 1) <> "'" And Len(word) <> 0 Then
 
 
-                objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 4, p, Footy2Control.IndependentFlags.IntPreAfterCheck, Color.PaleVioletRed)
+                editor.AddEmphasis(word, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 4, p, Footy2Control.IndependentFlags.IntPreAfterCheck, Color.PaleVioletRed)
 
 
             End If
@@ -169,11 +169,11 @@ Public Class Form1
         p(5) = False
         SR = New IO.StreamReader(Application.StartupPath & "\words\Events.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
-            sr1 = SR.ReadLine()
-            If Strings.Left(sr1, 1) <> "'" And Len(sr1) <> 0 Then
+            word = SR.ReadLine()
+            If Strings.Left(word, 1) <> "'" And Len(word) <> 0 Then
 
 
-                objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 5, p, Footy2Control.IndependentFlags.AlwaysCheck, Color.Red)
+                editor.AddEmphasis(word, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 5, p, Footy2Control.IndependentFlags.AlwaysCheck, Color.Red)
 
 
             End If
@@ -182,11 +182,11 @@ Public Class Form1
         'objects.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Objects.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
-            sr1 = SR.ReadLine()
-            If Strings.Left(sr1, 1) <> "'" And Len(sr1) <> 0 Then
+            word = SR.ReadLine()
+            If Strings.Left(word, 1) <> "'" And Len(word) <> 0 Then
 
 
-                objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 3, p, Footy2Control.IndependentFlags.FunctionOperatorCheck, Color.BlueViolet)
+                editor.AddEmphasis(word, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 3, p, Footy2Control.IndependentFlags.FunctionOperatorCheck, Color.BlueViolet)
 
 
             End If
@@ -195,17 +195,17 @@ Public Class Form1
         'Propertys.Iniの読み込み
         SR = New IO.StreamReader(Application.StartupPath & "\words\Properties.ini", System.Text.Encoding.GetEncoding("Shift-JIS"))
         Do Until SR.EndOfStream
-            sr1 = SR.ReadLine()
-            If Strings.Left(sr1, 1) <> "'" And Len(sr1) <> 0 Then
+            word = SR.ReadLine()
+            If Strings.Left(word, 1) <> "'" And Len(word) <> 0 Then
 
 
-                objc.AddEmphasis(sr1, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 3, p, Footy2Control.IndependentFlags.FunctionOperatorCheck, Color.Brown)
+                editor.AddEmphasis(word, "", Footy2Control.EmpMode.cmtowrd, Footy2Control.EmpType.Camel, 3, p, Footy2Control.IndependentFlags.FunctionOperatorCheck, Color.Brown)
 
 
             End If
         Loop
         SR.Close()
-        objc.FlushEmphasis()
+        editor.FlushEmphasis()
     End Sub
 
 
@@ -736,9 +736,9 @@ DOAGAIN:
         Dim confMsg As MsgBoxResult
         confMsg = MsgBox("このソフトを初期化します。" + vbNewLine + "設定データ等はすべて規定値に戻りますがよろしいですか？" + vbNewLine + "(初期化後強制終了します。)", MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, TITLE)
         If confMsg = MsgBoxResult.Yes Then
-            Dim ized As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData) & "\SampleAuthor"
-            If IO.Directory.Exists(ized) Then
-                Dim dirs() As String = System.IO.Directory.GetDirectories(ized)
+            Dim companyFolder As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData) & "\SampleAuthor"
+            If IO.Directory.Exists(companyFolder) Then
+                Dim dirs() As String = System.IO.Directory.GetDirectories(companyFolder)
                 Dim i As Integer = 0
                 For i = 0 To (dirs.Length - 1)
                     If Strings.Left(IO.Path.GetFileName(dirs(i)), 10) = "vediriptor" Then
@@ -747,7 +747,7 @@ DOAGAIN:
                 Next
 
                 Try
-                    IO.Directory.Delete(ized)
+                    IO.Directory.Delete(companyFolder)
                 Catch ex As IO.IOException
                     'avoid delete
                 End Try
