@@ -290,11 +290,8 @@ Public Class Form1
 
         If footy2s(TCmain.SelectedTab.Name).IsEdited Then
 DOAGAIN:
-            ' The button styles are combined bitwise: OkCancel (1) Or AbortRetryIgnore (2) gives
-            ' 3, the Yes/No/Cancel set, and Question (32) Or Critical (16) gives 48, so the answer
-            ' is Yes, No or Cancel. The caption drops its last character, the "*" that Timer1_Tick
-            ' appends to edited tabs.
-            Result = MsgBox(Strings.Left(TCmain.SelectedTab.Text, Len(TCmain.SelectedTab.Text) - 1) & "は変更されています。" + vbNewLine & "保存してから閉じますか？", MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, TITLE)
+            ' The caption drops its last character, the "*" that Timer1_Tick appends to edited tabs.
+            Result = MsgBox(Strings.Left(TCmain.SelectedTab.Text, Len(TCmain.SelectedTab.Text) - 1) & "は変更されています。" + vbNewLine & "保存してから閉じますか？", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, TITLE)
             If Result = MsgBoxResult.Yes Then
                 If nomal_save(TCmain.SelectedTab) = True Then
                     TABc(TCmain.SelectedTab.Name) = False
